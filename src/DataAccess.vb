@@ -68,9 +68,9 @@ Public Class DataAccess
     End Function
     ''' <summary>
     ''' Open runs before the Try, so a connection failure reaches the caller; a failing statement is
-    ''' shown and 0 is returned.
+    ''' shown and 0 is returned. values fill the statement's ? parameters in order.
     ''' </summary>
-    Public Function ExecuteNonQuery(ByVal sql As String, ByVal database As String) As Integer
+    Public Function ExecuteNonQuery(ByVal sql As String, ByVal database As String, ByVal ParamArray values() As Object) As Integer
         Dim ra As Integer
         Dim connstring As String = "Data Source=" & database
         Dim dbConnection As New SQLiteConnection(connstring)
@@ -78,6 +78,9 @@ Public Class DataAccess
         Dim dbCmd As New Data.SQLite.SQLiteCommand(dbConnection)
 
         dbCmd.CommandText = sql
+        For Each value In values
+            dbCmd.Parameters.AddWithValue(Nothing, value)
+        Next
         Try
             ra = dbCmd.ExecuteNonQuery
 
@@ -141,11 +144,16 @@ Public Class DataAccess
         End Try
 
     End Sub
-    Public Sub ConfigAddRecord()
+    Public Sub ConfigAddRecord(tablename As String)
+        ExecuteNonQuery("INSERT INTO config (`tablename`,`processed`) VALUES(?,0)", "config", tablename)
     End Sub
     Public Sub ConfigCreate()
+        CreateDatabase("config")
+        ExecuteNonQuery("CREATE TABLE config ([tablename] VARCHAR(30) NOT NULL, [processed] INTEGER DEFAULT 0 NOT NULL)", "config")
+        ExecuteNonQuery("CREATE TABLE contest ([name] VARCHAR(30) NOT NULL, [email] VARCHAR(50) NOT NULL)", "config")
     End Sub
-    Public Sub ConfigUpdateRecord()
+    Public Sub ConfigUpdateRecord(tablename As String)
+        ExecuteNonQuery("UPDATE config SET `processed`=1 WHERE `tablename`=?", "config", tablename)
     End Sub
     ''' <summary>
     ''' Columns follow tLogRec plus an autoincrement pkey. If the table already exists the error is
