@@ -41,12 +41,14 @@ Public Class DataAccess
     Public Function GetDataTable(ByVal sql As String, ByVal database As String, ByVal logname As String) As DataTable
 
         Dim dt As New Data.DataTable()
+        Dim dbConnection As SQLiteConnection = Nothing
+        Dim dbCmd As Data.SQLite.SQLiteCommand = Nothing
 
         Try
             Dim connstring As String = "Data Source=" & database
-            Dim dbConnection As New SQLiteConnection(connstring)
+            dbConnection = New SQLiteConnection(connstring)
             dbConnection.Open()
-            Dim dbCmd As New Data.SQLite.SQLiteCommand(dbConnection)
+            dbCmd = New Data.SQLite.SQLiteCommand(dbConnection)
 
             dbCmd.CommandText = sql
 
@@ -62,6 +64,8 @@ Public Class DataAccess
             emsg.TextBox1.Text = ex.StackTrace
             emsg.ShowDialog()
         Finally
+            If dbCmd IsNot Nothing Then dbCmd.Dispose()
+            If dbConnection IsNot Nothing Then dbConnection.Close()
 
         End Try
         Return dt
@@ -90,6 +94,8 @@ Public Class DataAccess
             emsg.TextBox1.Text = ex.StackTrace
             emsg.ShowDialog()
         Finally
+            dbCmd.Dispose()
+            dbConnection.Close()
 
         End Try
         Return ra
@@ -107,6 +113,8 @@ Public Class DataAccess
 
         dbCmd.CommandText = sql
         Dim x As Object = dbCmd.ExecuteScalar
+        dbCmd.Dispose()
+        dbConnection.Close()
         If x IsNot Nothing AndAlso Not IsDBNull(x) Then
             Return x.ToString
         Else

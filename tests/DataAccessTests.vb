@@ -20,6 +20,17 @@ Public Class DataAccessTests
         data.logAddRecord(rec, "fieldday", database)
     End Sub
 
+    <Runtime.InteropServices.DllImport("libc")>
+    Private Shared Function readlink(path As String, buffer As Byte(), size As Integer) As Integer
+    End Function
+
+    ''' <summary>Whether this process still has the database file open.</summary>
+    Private Function HeldOpen() As Boolean
+        Dim buffer(4095) As Byte
+        Return IO.Directory.GetFileSystemEntries("/proc/self/fd").Any(
+            Function(fd) Text.Encoding.UTF8.GetString(buffer, 0, Math.Max(readlink(fd, buffer, buffer.Length), 0)) = database)
+    End Function
+
     <Fact>
     Public Sub NewLogIsCreatedWithItsColumns()
         NewLog()
@@ -32,6 +43,7 @@ Public Class DataAccessTests
     Public Sub ContactIsWrittenReadAndChanged()
         NewLog()
         AddContact("W1AW", "O'Neil")
+        Assert.False(HeldOpen())
         Dim table = data.GetDataTable("SELECT * FROM fieldday", database, "fieldday")
         Assert.Equal("fieldday", table.TableName)
         Assert.Equal("O'Neil", table.Rows(0)("_name"))
@@ -39,6 +51,7 @@ Public Class DataAccessTests
         Assert.Equal(1, data.ExecuteNonQuery("UPDATE fieldday SET _points=3 WHERE _call='W1AW'", database))
         Assert.Equal("3", data.ExecuteScalar("SELECT _points FROM fieldday", database))
         Assert.Equal("", data.ExecuteScalar("SELECT _tenten FROM fieldday WHERE _call='K1ABC'", database))
+        Assert.False(HeldOpen())
     End Sub
 
     <Fact>
