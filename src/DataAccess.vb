@@ -247,8 +247,7 @@ Public Class DataAccess
     ''' </summary>
     Public Function TableExists(tb As String) As Boolean
         Dim sql As String = "SELECT tablename from config where `tablename`='" & SqlText(tb) & "'"
-        Dim dt = New DataTable
-        dt = GetDataTable(sql, "config", "config")
+        Dim dt As DataTable = GetDataTable(sql, "config", "config")
         Return (dt.Rows.Count > 0)
     End Function
     Public Sub CreateDatabase(name As String)
